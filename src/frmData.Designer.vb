@@ -134,7 +134,6 @@ Partial Class frmData
         '
         'dgvData
         '
-        Me.dgvData.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvData.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvData.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvData.Location = New System.Drawing.Point(0, 0)

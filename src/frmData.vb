@@ -101,6 +101,9 @@ Public Class frmData
         ' Both combo boxes sit at the same location, and optArea starts checked, so only the
         ' region list shows at first.
         cboJunle.Visible = False
+        ' AllCells is set only once the columns are in place: Mono's grid fails to size cells
+        ' while binding and inserting are still adding them.
+        Me.dgvData.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
     End Sub
 #End Region
 
