@@ -773,7 +773,7 @@ Public Class frmMain
         'プログレスバーの最大値と最小値をセットする
         Me.ProgressBar.Minimum = 0
         ' Progress here counts the listed BC years, not the calendar years.
-        Me.ProgressBar.Maximum = dataView_NonNen.Count - 1
+        Me.ProgressBar.Maximum = Math.Max(dataView_NonNen.Count - 1, 0)
 
 
         Cn.Open()
@@ -830,6 +830,8 @@ Public Class frmMain
                     .BackColor = Color.White
                     If IsDBNull(dataView_Nen.Item(Thing_Count).Item("年数備考")) Then
                         .Text = ""
+                        ' Under Mono a 0 px wide label stops the labels added before it from painting.
+                        .MinimumSize = New Size(1, 0)
                     Else
                         .Text = dataView_Nen.Item(Thing_Count).Item("年数備考")
                     End If
