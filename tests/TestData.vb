@@ -1,4 +1,3 @@
-Imports System.IO
 Imports Mono.Data.Sqlite
 
 ' The forms share the module's settings and one message loop, so the tests run one at a time.
@@ -10,13 +9,13 @@ Imports Mono.Data.Sqlite
 Friend Class TestData
     Implements IDisposable
 
-    Friend ReadOnly File As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".mdb")
+    Friend ReadOnly File As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".mdb")
 
     Friend Sub New()
         Using Cn As New SqliteConnection("Data Source=" & File)
             Cn.Open()
             Using Cmd As SqliteCommand = Cn.CreateCommand()
-                Cmd.CommandText = IO.File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data.sql"))
+                Cmd.CommandText = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data.sql"))
                 Cmd.ExecuteNonQuery()
             End Using
         End Using
