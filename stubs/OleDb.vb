@@ -6,8 +6,6 @@ Imports Mono.Data.Sqlite
 Namespace Global.System.Data.OleDb
 
     Public Class OleDbConnection
-        Implements IDisposable
-
         Friend ReadOnly Inner As SqliteConnection
 
         Public Sub New(ByVal connectionString As String)
@@ -30,7 +28,7 @@ Namespace Global.System.Data.OleDb
             Inner.Close()
         End Sub
 
-        Public Sub Dispose() Implements IDisposable.Dispose
+        Public Sub Dispose()
             Inner.Dispose()
         End Sub
     End Class
@@ -76,8 +74,6 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public Class OleDbDataAdapter
-        Implements IDisposable
-
         Friend ReadOnly Inner As SqliteDataAdapter
 
         Public Sub New(ByVal selectCommand As OleDbCommand)
@@ -92,7 +88,7 @@ Namespace Global.System.Data.OleDb
             Return Inner.Update(dataTable)
         End Function
 
-        Public Sub Dispose() Implements IDisposable.Dispose
+        Public Sub Dispose()
             Inner.Dispose()
         End Sub
     End Class

@@ -30,6 +30,13 @@ Public Class TimelineTests
         Return Timeline.pnlMain.Controls.OfType(Of Label)().Where(Function(l) l.Top = Top AndAlso l.Left > 20).ToDictionary(Function(l) l.Left)
     End Function
 
+    ''' <summary>The 100-year span 1600 to 1700, showing only the years with events.</summary>
+    Private Shared Sub Choose1600s(ByVal Title As frmTitle)
+        Title.rdb100.Checked = True
+        Title.cboHani.SelectedIndex = 16
+        Title.rdbNen_Part.Checked = True
+    End Sub
+
     Private Shared Function YearCount(ByVal Timeline As frmMain) As Integer
         Return Timeline.pnlMain.Controls.OfType(Of Label)().Count(Function(l) l.Name.StartsWith("lblNen") AndAlso Not l.Name.StartsWith("lblNenBikou"))
     End Function
@@ -65,11 +72,7 @@ Public Class TimelineTests
         Using Data As New TestData
             Data.AddEvent(1600, 1, 3, "関ヶ原の戦い")
             Data.AddEvent(1603, 1, 1, "江戸幕府")
-            OpenTimeline(Sub(Title)
-                             Title.rdb100.Checked = True
-                             Title.cboHani.SelectedIndex = 16
-                             Title.rdbNen_Part.Checked = True
-                         End Sub,
+            OpenTimeline(AddressOf Choose1600s,
                          Sub(Timeline)
                              Assert.Equal("1600年　～　1700年", Timeline.Text)
                              Assert.Equal(2, YearCount(Timeline))
@@ -92,9 +95,7 @@ Public Class TimelineTests
             Data.AddEvent(1600, 2, 3, "明軍の出兵")
             Data.AddEvent(1600, 3, 1, "東インド会社")
             OpenTimeline(Sub(Title)
-                             Title.rdb100.Checked = True
-                             Title.cboHani.SelectedIndex = 16
-                             Title.rdbNen_Part.Checked = True
+                             Choose1600s(Title)
                              Title.cboArea.SelectedIndex = Area
                              Title.cboJunle.SelectedIndex = Junle
                          End Sub,
@@ -170,9 +171,7 @@ Public Class TimelineTests
             Data.AddEvent(1600, 1, 3, "関ヶ原の戦い", "9月")
             Data.AddEvent(1600, 3, 1, "東インド会社")
             OpenTimeline(Sub(Title)
-                             Title.rdb100.Checked = True
-                             Title.cboHani.SelectedIndex = 16
-                             Title.rdbNen_Part.Checked = True
+                             Choose1600s(Title)
                              Title.rdbAreaDiv.Checked = True
                          End Sub,
                          Sub(Timeline)
@@ -192,9 +191,7 @@ Public Class TimelineTests
             Data.AddEvent(1600, 1, 3, "関ヶ原の戦い", "9月")
             Data.AddEvent(1600, 3, 1, "東インド会社")
             OpenTimeline(Sub(Title)
-                             Title.rdb100.Checked = True
-                             Title.cboHani.SelectedIndex = 16
-                             Title.rdbNen_Part.Checked = True
+                             Choose1600s(Title)
                              Title.rdbJunleDiv.Checked = True
                          End Sub,
                          Sub(Timeline)
