@@ -125,7 +125,10 @@ Public Class frmData
     ''' <remarks></remarks>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' Every pending insert, update and delete in the table is written; closing without this
-        ' keeps nothing.
+        ' keeps nothing. The edit still open in the current cell and row is committed first, or
+        ' Update would not see it.
+        dgvData.EndEdit()
+        Me.BindingContext(dgvData.DataSource).EndCurrentEdit()
         Adapter.Update(dgvData.DataSource)
         Me.Close()
     End Sub
@@ -190,7 +193,7 @@ Public Class frmData
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub frmData_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Me.Dispose()
+        If Not e.Cancel Then Me.Dispose()
     End Sub
 #End Region
 

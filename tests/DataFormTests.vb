@@ -31,10 +31,15 @@ Public Class DataFormTests
             History.Rows.Add(Nothing, 1853, "6月", 4, 1, "黒船来航")
             History.Select("出来事 = '鉄砲伝来'")(0)("年数") = 1542
             History.Select("出来事 = '関ヶ原の戦い'")(0).Delete()
+            ' A note still being typed into the current cell is saved as well.
+            Form.dgvData.CurrentCell = Form.dgvData("年数備考", 0)
+            Form.dgvData.BeginEdit(True)
+            Form.dgvData.EditingControl.Text = "8月"
 
             Form.btnOK.PerformClick()
 
             Assert.True(Form.IsDisposed)
+            Assert.Equal("8月", Data.Query("SELECT 年数備考 FROM 歴史 WHERE 出来事 = ? AND 年数 = ?", "鉄砲伝来", 1542))
             Assert.Equal(1853L, Data.Query("SELECT 年数 FROM 歴史 WHERE 出来事 = ? AND 年数備考 = ? AND 地域 = ? AND ジャンル = ? AND ID IS NOT NULL", "黒船来航", "6月", 4, 1))
             Assert.Equal(1542L, Data.Query("SELECT 年数 FROM 歴史 WHERE 出来事 = ?", "鉄砲伝来"))
             Assert.Equal(0L, Data.Query("SELECT COUNT(*) FROM 歴史 WHERE 出来事 = ?", "関ヶ原の戦い"))
