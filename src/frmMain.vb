@@ -869,11 +869,8 @@ Public Class frmMain
         Next
         Cn.Close()
 
-        If THING_ONLY Then
-            Nen_Count = lblNen_Count
-        Else
-            Nen_Count = END_YEAR - START_YEAR + 1
-        End If
+        ' BC_Show makes a label only for each listed year, with THING_ONLY set or not.
+        Nen_Count = lblNen_Count
         'pnlMainサイズの設定
         pnlMain.Size = New System.Drawing.Size(SCREEN_WIDTH, Nen_Count * (YEAR_HEIGHT * ONE_YEAR_COUNT + YOHAKU))
         picBack.Size = pnlMain.Size '背景ビットマップのサイズを同じに
@@ -994,6 +991,7 @@ Public Class frmMain
                 g.DrawLine(Line_Pen, 0, Line_Height, picBack.Width, Line_Height)
             End If
         Next
+        Line_Pen.Dispose() : Kokuseki_Pen.Dispose() : g.Dispose()
     End Sub
 
     Private Sub Age_Paint()
@@ -1084,6 +1082,7 @@ Public Class frmMain
                     ' The era colour fills only the strip left of NEN_LEFT, beside the year
                     ' numbers.
                     g.FillRectangle(Age_Brush, New Rectangle(0, Ut, NEN_LEFT, Sita - Ut))
+                    Age_Brush.Dispose() : g.Dispose()
                 End If
                 ' Stop when the inner advance has run past the last label, so the outer loop does
                 ' not read a name that does not exist.
