@@ -277,7 +277,6 @@ Public Class frmMain
             Age_Paint()
 
         End If
-        Exit Sub
 
     End Sub
 
@@ -306,7 +305,6 @@ Public Class frmMain
         '年数指定ループ
         For Nen = START_YEAR To END_YEAR
             Me.ProgressBar.Value = Nen  'プログレスバーに表示する
-            SQL = ""
             SQL = "年数 = " & Nen
             dataView_Nen.RowFilter = SQL '年数を絞る
             If THING_ONLY Then
@@ -493,7 +491,6 @@ Public Class frmMain
         '年数指定ループ
         For i = START_YEAR To END_YEAR
             Me.ProgressBar.Value = i
-            SQL = ""
             SQL = "年数 = " & i
             ' This first filter is used only to skip empty years under THING_ONLY. Each column
             ' then filters again by year and region.
@@ -504,7 +501,6 @@ Public Class frmMain
             lblNen_Make(i)
 
             For Thing_Count = 0 To Table_Area.Rows.Count - 1
-                SQL = ""
                 SQL = "年数 = " & i & " AND 地域 = " & Table_Area.Rows(Thing_Count).Item("ID")
                 Head_ID = Table_Area.Rows(Thing_Count).Item("ID")
                 dataView_Nen.RowFilter = SQL '年数を絞る 何もない場合は０件
@@ -648,7 +644,6 @@ Public Class frmMain
         '年数指定ループ
         For i = START_YEAR To END_YEAR
             Me.ProgressBar.Value = i
-            SQL = ""
             SQL = "年数 = " & i
             dataView_Nen.RowFilter = SQL '年数を絞る
             If THING_ONLY Then
@@ -657,7 +652,6 @@ Public Class frmMain
             lblNen_Make(i)
 
             For Thing_Count = 0 To Table_Junle.Rows.Count - 1
-                SQL = ""
                 SQL = "年数 = " & i & " AND ジャンル = " & Table_Junle.Rows(Thing_Count).Item("ID")
                 Head_ID = Table_Junle.Rows(Thing_Count).Item("ID")
                 dataView_Nen.RowFilter = SQL '年数を絞る 何もない場合は０件
@@ -786,7 +780,6 @@ Public Class frmMain
 
             lblNen_Make(Nen)
 
-            SQL = ""
             SQL = "年数 = " & Nen
             dataView_Nen.RowFilter = SQL '年数を絞る
             '出来事の数だけ回す
