@@ -207,18 +207,18 @@ Public Class frmData
         Dim A_Table As DataTable = dgvData.DataSource
         ' The grid shows the table's DefaultView, so a filter set here changes the rows on screen.
         Dim A_View As DataView = A_Table.DefaultView
-        Dim A_Sort As String = ""
+        Dim A_Filter As String = ""
 
         '-----「抽出条件の生成」-------------------------------------
         If optArea.Checked Then '地域が選択された場合
             ' The filter compares the ID, not the name; an ID of 3 gives "地域 = 3".
-            A_Sort = "地域 = " & cboArea.SelectedValue
+            A_Filter = "地域 = " & cboArea.SelectedValue
         Else
-            A_Sort = "ジャンル = " & cboJunle.SelectedValue
+            A_Filter = "ジャンル = " & cboJunle.SelectedValue
         End If
 
         '-----「フィルター適用」-------------------------------------
-        A_View.RowFilter = A_Sort
+        A_View.RowFilter = A_Filter
 
         dgvData.Select()
     End Sub
