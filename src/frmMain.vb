@@ -115,7 +115,7 @@ Public Class frmMain
         ' The Jet 4.0 OLE DB provider exists only as 32-bit, so the process must run as 32-bit to
         ' open the MDB file.
         Dim Cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MDB_FILE)
-        Dim dgvColNen As DataGridViewComboBoxColumn
+        Dim dgvColArea As DataGridViewComboBoxColumn
         Dim dgvColJunle As DataGridViewComboBoxColumn
         Dim Cmd As OleDbCommand = Cn.CreateCommand '新しいSQL文
         Dim Ada As New OleDbDataAdapter(Cmd)       'データアダプター
@@ -194,21 +194,21 @@ Public Class frmMain
             .AllowUserToAddRows = False
 
             'IDに対応する項目名に変更
-            dgvColNen = New DataGridViewComboBoxColumn
-            dgvColNen.DataSource = Table_Area      'データベースのテーブル
-            dgvColNen.DataPropertyName = "地域" 'データソースの列
-            dgvColNen.ValueMember = "ID"  'データベースの列
-            dgvColNen.DisplayMember = "地域"    'データベースの列
+            dgvColArea = New DataGridViewComboBoxColumn
+            dgvColArea.DataSource = Table_Area      'データベースのテーブル
+            dgvColArea.DataPropertyName = "地域" 'データソースの列
+            dgvColArea.ValueMember = "ID"  'データベースの列
+            dgvColArea.DisplayMember = "地域"    'データベースの列
             ' The ID column is replaced by a combo column bound to the lookup table, so the grid
             ' shows names instead of numbers. It goes in at the old column's position.
-            .Columns.Insert(.Columns("地域").Index, dgvColNen)
+            .Columns.Insert(.Columns("地域").Index, dgvColArea)
             .Columns.Remove("地域")
             ' The name is set only after the bound column is removed, so that Columns("地域") finds
             ' the new column.
-            dgvColNen.Name = "地域"
+            dgvColArea.Name = "地域"
             .Columns("地域").SortMode = DataGridViewColumnSortMode.Automatic
             ' DisplayStyle Nothing hides the drop-down button, leaving a read-only name cell.
-            dgvColNen.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
+            dgvColArea.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
 
             dgvColJunle = New DataGridViewComboBoxColumn
             dgvColJunle.DataSource = Table_Junle      'データベースのテーブル
@@ -946,7 +946,7 @@ Public Class frmMain
         Dim Thing_Count As Integer
         Dim Line_Height As Integer
         Dim g As Graphics
-        Dim Line_Pen, Kokuseki_Pen As Pen
+        Dim Line_Pen, Century_Pen As Pen
         Dim lbl As Label
 
         '線を描く場所の指定
@@ -959,7 +959,7 @@ Public Class frmMain
 
 
         Line_Pen = New Pen(Color.LightGray, 1)
-        Kokuseki_Pen = New Pen(Color.Black, 2)
+        Century_Pen = New Pen(Color.Black, 2)
 
         If MODE_SHOW = "すべて" Then
             ' In すべて mode the divider sits at the region column. In column modes it sits after the
@@ -979,12 +979,12 @@ Public Class frmMain
             ' from 1899 to 1900 (18 to 19). Integer division truncates toward zero, so every year
             ' from -99 to 99 falls in the same group.
             If Thing_Count > 0 AndAlso CInt(pnlMain.Controls.Item("lblNen" & Thing_Count).Tag) \ 100 <> CInt(pnlMain.Controls.Item("lblNen" & Thing_Count - 1).Tag) \ 100 Then
-                g.DrawLine(Kokuseki_Pen, 0, Line_Height, picBack.Width, Line_Height)
+                g.DrawLine(Century_Pen, 0, Line_Height, picBack.Width, Line_Height)
             Else
                 g.DrawLine(Line_Pen, 0, Line_Height, picBack.Width, Line_Height)
             End If
         Next
-        Line_Pen.Dispose() : Kokuseki_Pen.Dispose() : g.Dispose()
+        Line_Pen.Dispose() : Century_Pen.Dispose() : g.Dispose()
     End Sub
 
     Private Sub Age_Paint()
@@ -1040,8 +1040,8 @@ Public Class frmMain
 
 
         Dim Start_Nen, End_Nen, i As Integer
-        Dim Ut, Sita As Integer
-        Dim Start_Button As Integer
+        Dim Ue, Sita As Integer
+        Dim Start_Index As Integer
 
         Dim g As Graphics
         Dim Age_Brush As SolidBrush
@@ -1054,7 +1054,7 @@ Public Class frmMain
                 End_Nen = dgvAge.Item("終了年", dgvRow.Index).Value
                 ' An era covers 開始年 up to but not including 終了年.
                 If Nen >= Start_Nen AndAlso Nen < End_Nen Then
-                    Start_Button = i
+                    Start_Index = i
                     ' This advances the label index past every year still inside the era. The band
                     ' then runs from the top of the first such year to the top of the first year
                     ' after it, or to the end of the list.
@@ -1066,7 +1066,7 @@ Public Class frmMain
 
                     ' Band edges are slot index times the per-year step, so they line up with the
                     ' lblNen labels even when THING_ONLY skips years.
-                    Ut = Start_Button * (YEAR_HEIGHT * ONE_YEAR_COUNT + YOHAKU)
+                    Ue = Start_Index * (YEAR_HEIGHT * ONE_YEAR_COUNT + YOHAKU)
                     Sita = i * (YEAR_HEIGHT * ONE_YEAR_COUNT + YOHAKU)
                     ' This paints over the bitmap that Draw_Line created, so Age_Paint must run
                     ' after Draw_Line.
@@ -1074,7 +1074,7 @@ Public Class frmMain
                     Age_Brush = New SolidBrush(dgvAge.Item("時代", dgvRow.Index).Style.BackColor)
                     ' The era colour fills only the strip left of NEN_LEFT, beside the year
                     ' numbers.
-                    g.FillRectangle(Age_Brush, New Rectangle(0, Ut, NEN_LEFT, Sita - Ut))
+                    g.FillRectangle(Age_Brush, New Rectangle(0, Ue, NEN_LEFT, Sita - Ue))
                     Age_Brush.Dispose() : g.Dispose()
                 End If
                 ' Stop when the inner advance has run past the last label, so the outer loop does
